@@ -24,7 +24,7 @@ Public Class frmUploader
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
-        Dim a As New frmConnectionString
+        Dim a As New frmConnectionSettings
         a.ShowDialog()
         strLogUsageFile = My.Settings.UsageLogFile
         txtWebUploadUpdateLog.Text = strLogUsageFile
@@ -411,7 +411,7 @@ Public Class frmUploader
 
         Try
             Dim q As String = " UPDATE logSystem SET logDate = GETDATE() WHERE logName = 'WEBUPLOADER' "
-            CreateCommand(q, ConnectionStringMSQL)
+            qFunctions.CreateCommand(q, ConnectionStringMSQL)
 
             IO.File.SetCreationTime(_strPath, d)
 
@@ -431,7 +431,14 @@ Public Class frmUploader
     End Sub
 
     Private Sub ConfigurationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConfigurationToolStripMenuItem.Click
-
+        ' An empty or cancelled answer leaves the usage log file as it is.
+        Dim strPath As String = InputBox("Usage log file", "Configuration", My.Settings.UsageLogFile)
+        If strPath.Length = 0 Then Return
+        My.Settings.UsageLogFile = strPath
+        My.Settings.Save()
+        strLogUsageFile = strPath
+        txtLogFile.Text = strPath
+        txtWebUploadUpdateLog.Text = strPath
     End Sub
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
@@ -485,12 +492,12 @@ Public Class frmUploader
                 Case "dgTransaction"
                     .Columns("ID").Width = 50
                     .Columns("CarID").Width = 40
-                    .Columns("GPSTime").Width = 126
+                    .Columns("gpsTime").Width = 126
                     .Columns("Lat").Width = 57
                     .Columns("Lon").Width = 66
                     .Columns("Speed").Width = 47
                     .Columns("Power").Width = 46
-                    .Columns("Acc").Width = 37
+                    .Columns("ACC").Width = 37
                     .Columns("Door").Width = 35
                     .Columns("StreetID").Width = 60
                     .Columns("BarangayID").Width = 76

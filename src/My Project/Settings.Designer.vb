@@ -1,0 +1,47 @@
+Namespace My
+
+    <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()> _
+    Partial Friend NotInheritable Class MySettings
+        Inherits Global.System.Configuration.ApplicationSettingsBase
+
+        Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()), MySettings)
+
+        Public Shared ReadOnly Property [Default]() As MySettings
+            Get
+                Return defaultInstance
+            End Get
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("Server=dbserver.example\SQLINSTANCE;Database=GPS;User Id=sa;Password=YOUR_PASSWORD;")> _
+        Public Property ConnectionString() As String
+            Get
+                Return CType(Me("ConnectionString"), String)
+            End Get
+            Set(ByVal value As String)
+                Me("ConnectionString") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public Property UsageLogFile() As String
+            Get
+                Return CType(Me("UsageLogFile"), String)
+            End Get
+            Set(ByVal value As String)
+                Me("UsageLogFile") = value
+            End Set
+        End Property
+    End Class
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+
+        Friend ReadOnly Property Settings() As Global.WebUploader.My.MySettings
+            Get
+                Return Global.WebUploader.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
