@@ -34,12 +34,16 @@ Public Class UploadTests
         form.Dispose()
     End Sub
 
+    Private Function Ids(ByVal query As String) As String
+        Return String.Join(",", qFunctions.getDataGridRows(query, StandIn).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+    End Function
+
     Private Function Uploaded() As String
-        Return String.Join(",", qFunctions.getDataGridRows("SELECT id FROM uploads ORDER BY id", StandIn).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+        Return Ids("SELECT id FROM uploads ORDER BY id")
     End Function
 
     Private Function Tagged() As String
-        Return String.Join(",", qFunctions.getDataGridRows("SELECT id FROM GPS WHERE WebUploaded = 1 ORDER BY id", StandIn).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+        Return Ids("SELECT id FROM GPS WHERE WebUploaded = 1 ORDER BY id")
     End Function
 
     <Fact>

@@ -33,7 +33,6 @@ Public Class TdsServer
                         Case &H10 : Send(stream, LoginReply())
                         Case &H1 : Send(stream, Run(Encoding.Unicode.GetString(message, HeadersLength(message), message.Length - HeadersLength(message)), New Dictionary(Of String, String)))
                         Case &H3 : Send(stream, RunRpc(message))
-                        Case &H6 : Send(stream, Token(Sub(w) Done(w, &H20, 0)))
                     End Select
                 Loop
             End Using
