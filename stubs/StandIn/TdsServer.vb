@@ -226,17 +226,13 @@ Public Class TdsServer
                 types(i) = reader.GetFieldType(i)
                 w.Write(0)
                 w.Write(CUShort(1))
-                Select Case types(i)
-                    Case GetType(Boolean) : w.Write(New Byte() {&H68, 1})
-                    Case GetType(Short), GetType(Integer) : w.Write(New Byte() {&H26, 4})
-                    Case GetType(Long) : w.Write(New Byte() {&H26, 8})
-                    Case GetType(Single), GetType(Double), GetType(Decimal) : w.Write(New Byte() {&H6D, 8})
-                    Case GetType(DateTime) : w.Write(New Byte() {&H6F, 8})
-                    Case Else
-                        w.Write(CByte(&HE7))
-                        w.Write(CUShort(8000))
-                        w.Write(Collation)
-                End Select
+                If TypeInfo(types(i)) IsNot Nothing Then
+                    w.Write(TypeInfo(types(i)))
+                Else
+                    w.Write(CByte(&HE7))
+                    w.Write(CUShort(8000))
+                    w.Write(Collation)
+                End If
                 BVarChar(w, Spelled(reader.GetName(i), sql))
             Next
             While reader.Read()
@@ -252,9 +248,22 @@ Public Class TdsServer
         Done(w, &H10, rows)
     End Sub
 
+    ' BITN, INTN, FLTN or DATETIMN with its length; Nothing for NVARCHAR.
+    Private Shared Function TypeInfo(ByVal type As Type) As Byte()
+        Select Case type
+            Case GetType(Boolean) : Return {&H68, 1}
+            Case GetType(Short), GetType(Integer) : Return {&H26, 4}
+            Case GetType(Long) : Return {&H26, 8}
+            Case GetType(Single), GetType(Double), GetType(Decimal) : Return {&H6D, 8}
+            Case GetType(DateTime) : Return {&H6F, 8}
+        End Select
+        Return Nothing
+    End Function
+
     Private Shared Sub WriteValue(ByVal w As BinaryWriter, ByVal type As Type, ByVal value As Object)
         If value Is Nothing Then
-            If type Is GetType(Boolean) OrElse type.IsPrimitive OrElse type Is GetType(Decimal) OrElse type Is GetType(DateTime) Then w.Write(CByte(0)) Else w.Write(UShort.MaxValue)
+            ' A zero length for the fixed types, USHORT 0xFFFF for NVARCHAR.
+            If TypeInfo(type) IsNot Nothing Then w.Write(CByte(0)) Else w.Write(UShort.MaxValue)
             Return
         End If
         Select Case type
