@@ -217,9 +217,9 @@ Public Class frmUploader
 
 
                 Dim cm As New SqlClient.SqlCommand(q, cn)
-                ' The date goes to the server as text, so txtNewerThan must hold a value SQL
-                ' Server can convert to a date.
-                cm.Parameters.AddWithValue("@NewerThan", txtNewerThan.Text.Trim)
+                ' txtNewerThan holds the date as this machine's culture writes it; it goes to the
+                ' server as a date, so the server's own date format plays no part.
+                cm.Parameters.AddWithValue("@NewerThan", CDate(txtNewerThan.Text.Trim))
                 cm.Connection.Open()
                 Dim dr As SqlClient.SqlDataReader = cm.ExecuteReader
                 Dim intCounter As Integer = 0

@@ -107,9 +107,16 @@ Public Class UploadTests
 
     <Fact>
     Public Sub OnlyRowsNewerThanTheBoxAreSentAndTheGridKeepsRowsRows()
-        form.txtNewerThan.Text = DateAdd(DateInterval.Minute, -45, Now)
-        form.nudRows.Value = 1
-        CallPrivate(form, "UploadGPS2WebServer")
+        ' The box's date written day first, as this machine's culture may write it.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            form.txtNewerThan.Text = DateAdd(DateInterval.Minute, -45, Now)
+            form.nudRows.Value = 1
+            CallPrivate(form, "UploadGPS2WebServer")
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
         Assert.Equal("86806,86807", Uploaded())
         Assert.Equal(1, form.dgTransaction.Rows.Count)
     End Sub

@@ -142,25 +142,31 @@ Public Class TdsServer
         While pos < message.Length
             Dim name As String = Encoding.Unicode.GetString(message, pos + 1, message(pos) * 2)
             pos += 1 + message(pos) * 2 + 2
-            Dim maxLength As Integer = BitConverter.ToUInt16(message, pos)
-            pos += 2 + Collation.Length
             Dim value As String = Nothing
-            If maxLength = &HFFFF Then
-                Dim text As New MemoryStream
-                If BitConverter.ToUInt64(message, pos) <> UInt64.MaxValue Then
-                    Dim chunk As Integer
-                    Do
-                        chunk = BitConverter.ToInt32(message, pos + 8)
-                        text.Write(message, pos + 12, chunk)
-                        pos += 4 + chunk
-                    Loop While chunk > 0
-                    value = Encoding.Unicode.GetString(text.ToArray())
-                End If
-                pos += 8
+            If message(pos - 1) = &H6F Then
+                ' DATETIMN: its length, then days since 1900-01-01 and 1/300 seconds since midnight.
+                If message(pos + 1) = 8 Then value = New DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(message, pos + 2)).AddTicks(BitConverter.ToUInt32(message, pos + 6) * 100000L \ 3).ToString("yyyy-MM-dd HH:mm:ss.fff")
+                pos += 2 + message(pos + 1)
             Else
-                Dim length As Integer = BitConverter.ToUInt16(message, pos)
-                If length <> &HFFFF Then value = Encoding.Unicode.GetString(message, pos + 2, length) Else length = 0
-                pos += 2 + length
+                Dim maxLength As Integer = BitConverter.ToUInt16(message, pos)
+                pos += 2 + Collation.Length
+                If maxLength = &HFFFF Then
+                    Dim text As New MemoryStream
+                    If BitConverter.ToUInt64(message, pos) <> UInt64.MaxValue Then
+                        Dim chunk As Integer
+                        Do
+                            chunk = BitConverter.ToInt32(message, pos + 8)
+                            text.Write(message, pos + 12, chunk)
+                            pos += 4 + chunk
+                        Loop While chunk > 0
+                        value = Encoding.Unicode.GetString(text.ToArray())
+                    End If
+                    pos += 8
+                Else
+                    Dim length As Integer = BitConverter.ToUInt16(message, pos)
+                    If length <> &HFFFF Then value = Encoding.Unicode.GetString(message, pos + 2, length) Else length = 0
+                    pos += 2 + length
+                End If
             End If
             values.Add(New KeyValuePair(Of String, String)(name, value))
         End While
