@@ -306,6 +306,7 @@ Public Class frmUploader
 
             End Select
         Catch ex As Exception
+            lblcount.Text &= " - " & ex.Message
         End Try
     End Sub
     Private Sub AddRow2Grid(ByVal _strRowDetails As String, ByVal dgv As DataGridView)

@@ -119,6 +119,11 @@ Public Class UploadTests
         End Try
         Assert.Equal("86806,86807", Uploaded())
         Assert.Equal(1, form.dgTransaction.Rows.Count)
+
+        ' A failed pass says why.
+        form.txtNewerThan.Text = "not a date"
+        CallPrivate(form, "getTransaction")
+        Assert.Contains("not a date", form.lblcount.Text)
     End Sub
 
     <Fact>
