@@ -197,10 +197,11 @@ Public Class frmUploader
             If chkUploadAll.Checked = False And btnApplyFilter.Visible = False Then
                 If rdoInclude.Checked Then
 
-                    q &= " AND CarID IN (" & strPickedCarID & ") "
+                    ' With no car ticked, IN (NULL) matches no row and Exclude leaves every car in.
+                    q &= " AND CarID IN (" & If(strPickedCarID = "", "NULL", strPickedCarID) & ") "
 
 
-                Else
+                ElseIf strPickedCarID <> "" Then
                     q &= " AND NOT CarID IN (" & strPickedCarID & ") "
 
 

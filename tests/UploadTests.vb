@@ -150,5 +150,20 @@ Public Class UploadTests
         CallPrivate(form, "UploadGPS2WebServer")
         ' Cars 2 and 3 left out: car 4's row joins car 1's.
         Assert.Equal("86801,86804,86807", Uploaded())
+
+        ' No car ticked: Include Only sends none, Exclude leaves every car in.
+        For Each row As DataGridViewRow In form.dgCars.Rows
+            row.Cells("Choose").Value = False
+        Next
+        form.rdoInclude.Checked = True
+        form.btnRemoveFilter.PerformClick()
+        form.btnApplyFilter.PerformClick()
+        form.lblcount.Text = ""
+        CallPrivate(form, "UploadGPS2WebServer")
+        Assert.Equal("", form.lblcount.Text)
+        Assert.Equal("86801,86804,86807", Uploaded())
+        form.rdoExclude.Checked = True
+        CallPrivate(form, "UploadGPS2WebServer")
+        Assert.Equal("86801,86803,86804,86805,86806,86807", Uploaded())
     End Sub
 End Class
