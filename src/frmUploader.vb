@@ -442,13 +442,12 @@ Public Class frmUploader
         txtLogFile.Text = strPath
         txtWebUploadUpdateLog.Text = strPath
     End Sub
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Async Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
 
         getTransaction()
-        ' This sleep blocks the UI thread for ten seconds on each tick, on top of the ten-second
-        ' timer interval.
-        Thread.Sleep(10000)
+        ' The usage stamp follows ten seconds later; the wait leaves the form responsive.
+        Await Task.Delay(10000)
         UpdateLogFile(My.Settings.UsageLogFile)
     End Sub
 

@@ -72,8 +72,12 @@ Public Class UploadTests
     <Fact>
     Public Sub UsageStampSetsLogDateAndCreatesThenStampsTheFile()
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString() & ".log")
-        CallPrivate(form, "UpdateLogFile", path)
-        Assert.True(IO.File.Exists(path))
+        Global.WebUploader.My.Settings.UsageLogFile = path
+        ' The tick hands the form back at once; its stamp follows ten seconds on.
+        Dim started As Date = Now
+        CallPrivate(form, "Timer1_Tick", form.Timer1, EventArgs.Empty)
+        Assert.InRange(Now - started, TimeSpan.Zero, TimeSpan.FromSeconds(5))
+        PumpUntil(Function() IO.File.Exists(path))
         Assert.InRange(CDate(qFunctions.GetScalar("SELECT logDate FROM logSystem WHERE logName = 'WEBUPLOADER'", StandIn)), Now.AddMinutes(-1), Now.AddMinutes(1))
 
         IO.File.SetLastWriteTime(path, New Date(2000, 1, 1))
