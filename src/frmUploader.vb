@@ -258,7 +258,8 @@ Public Class frmUploader
                     strUploadURL &= "&barangayid=" & dr("BarangayID").ToString
                     strUploadURL &= "&cityid=" & dr("CityID").ToString
 
-                    If strGPSData <> strPreviousGPSData Then AddRow2Grid(strGPSData, dgTransaction)
+                    ' Compared without the upload time stamp, which differs on every read.
+                    If strGPSData.Remove(strGPSData.LastIndexOf("|")) <> strPreviousGPSData Then AddRow2Grid(strGPSData, dgTransaction)
 
                     If radMethodURL.Checked Then
                         Dim strHTML As String = ""
@@ -288,6 +289,10 @@ Public Class frmUploader
                             TagUploadedIDList()
                             Exit While
                         End If
+                    Else
+                        ' The page method posts only the last row read, so only its ID waits for
+                        ' the tag after Submit.
+                        strUploadIDList = "," & dr("ID").ToString
                     End If
 
                     If intCounter >= nudIncrement.Value Then Exit While
@@ -377,10 +382,10 @@ Public Class frmUploader
         If el Is Nothing Or strGPSData = "" Then Exit Sub
         fullyLoaded = True
         el.InnerText = strGPSData & vbCr
-        If strGPSData <> strPreviousGPSData Then
+        If strGPSData.Remove(strGPSData.LastIndexOf("|")) <> strPreviousGPSData Then
             WebBrowser1.Document.GetElementById("Submit").InvokeMember("click")
             Thread.Sleep(3)
-            strPreviousGPSData = strGPSData
+            strPreviousGPSData = strGPSData.Remove(strGPSData.LastIndexOf("|"))
             ' Clearing the data stops the same record from being submitted again when the page
             ' reloads after the click.
             strGPSData = ""
