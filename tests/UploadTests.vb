@@ -46,6 +46,13 @@ Public Class UploadTests
         Return Ids("SELECT id FROM GPS WHERE WebUploaded = 1 ORDER BY id")
     End Function
 
+    ''' <summary>Ticks the cars whose ID fits and unticks the rest.</summary>
+    Private Sub TickCars(ByVal fits As Func(Of Integer, Boolean))
+        For Each row As DataGridViewRow In form.dgCars.Rows
+            row.Cells("Choose").Value = fits(CInt(row.Cells("ID").Value))
+        Next
+    End Sub
+
     <Fact>
     Public Sub LoadListsTheCarsWithATickColumnAndATickCountsThePendingRows()
         Assert.Equal(StandIn, form.txtConnectionString.Text)
@@ -134,9 +141,7 @@ Public Class UploadTests
     Public Sub CarFilterIncludesOnlyOrExcludesTheTickedCars()
         form.chkUploadAll.Checked = False
         Assert.False(form.SplitContainer1.Panel1Collapsed)
-        For Each row As DataGridViewRow In form.dgCars.Rows
-            row.Cells("Choose").Value = (row.Cells("ID").Value = 1)
-        Next
+        TickCars(Function(id) id = 1)
         WhenShown(Function(f) f.Controls.OfType(Of Button).Any(Function(b) b.Text.Replace("&", "") = "Yes"),
                   Sub(f) f.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick())
         CallPrivate(form, "dgCars_Click", form.dgCars, EventArgs.Empty)
@@ -145,9 +150,7 @@ Public Class UploadTests
         CallPrivate(form, "UploadGPS2WebServer")
         Assert.Equal("86801,86804", Uploaded())
 
-        For Each row As DataGridViewRow In form.dgCars.Rows
-            row.Cells("Choose").Value = (row.Cells("ID").Value <> 1)
-        Next
+        TickCars(Function(id) id <> 1)
         form.rdoExclude.Checked = True
         form.btnRemoveFilter.PerformClick()
         form.btnApplyFilter.PerformClick()
@@ -156,9 +159,7 @@ Public Class UploadTests
         Assert.Equal("86801,86804,86807", Uploaded())
 
         ' No car ticked: Include Only sends none, Exclude leaves every car in.
-        For Each row As DataGridViewRow In form.dgCars.Rows
-            row.Cells("Choose").Value = False
-        Next
+        TickCars(Function(id) False)
         form.rdoInclude.Checked = True
         form.btnRemoveFilter.PerformClick()
         form.btnApplyFilter.PerformClick()
