@@ -27,7 +27,7 @@ Public Class frmConnectionSettings
         Timer1.Start()
     End Sub
 
-    Private Sub btnChangeConnection_Click(sender As Object, e As EventArgs) Handles btnStopCountdown.Click
+    Private Sub btnStopCountdown_Click(sender As Object, e As EventArgs) Handles btnStopCountdown.Click
         Timer1.Stop()
     End Sub
 

@@ -11,9 +11,9 @@ Public Class frmUploader
     Private strLogUsageFile As String
     Private timeStart As Date
     Private args As String() = New String(3) {}
-    Public Delegate Sub DelegateUIUpdate(ByVal strPlace01 As String, _
-        ByVal strPlace02 As String, _
-        ByVal strPlace03 As String, _
+    Public Delegate Sub DelegateUIUpdate(ByVal strClock As String, _
+        ByVal strIDList As String, _
+        ByVal strLabel3 As String, _
         ByVal strCounter As String
         )
     Private strGPSData As String
@@ -21,7 +21,7 @@ Public Class frmUploader
     Private strPickedCarID As String
     Private fullyLoaded As Boolean
     Private strPreviousGPSData As String
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmUploader_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
         Dim a As New frmConnectionSettings
@@ -97,14 +97,14 @@ Public Class frmUploader
         Return
 
     End Sub
-    Public Sub UIUpdate(ByVal strPlace01 As String, _
-            ByVal strPlace02 As String, _
-            ByVal strPlace03 As String, _
+    Public Sub UIUpdate(ByVal strClock As String, _
+            ByVal strIDList As String, _
+            ByVal strLabel3 As String, _
             ByVal strCounter As String)
 
-        lblClock.Text = strPlace01
-        lblIDList.Text = strPlace02
-        Label3.Text = strPlace03
+        lblClock.Text = strClock
+        lblIDList.Text = strIDList
+        Label3.Text = strLabel3
         Me.Refresh()
     End Sub
 
@@ -470,7 +470,7 @@ Public Class frmUploader
         End If
     End Sub
 
-    Private Sub chkAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkUploadAll.CheckedChanged
+    Private Sub chkUploadAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkUploadAll.CheckedChanged
         If chkUploadAll.Checked = True Then
             pnlFilter.Enabled = False
         Else
