@@ -49,8 +49,6 @@ Public Class frmConnectionSettings
 
     Private Sub btnProceed_Click(sender As Object, e As EventArgs) Handles btnProceed.Click
         ConnectionStringMSQL = txtConnectionString.Text
-
-        ConnectionStringMSQL = txtConnectionString.Text
         ' Only Proceed saves the string; the countdown path does not.
         My.Settings.ConnectionString = txtConnectionString.Text
         My.Settings.Save()

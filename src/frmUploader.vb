@@ -94,8 +94,6 @@ Public Class frmUploader
         ' Argument order matches UIUpdate: clock, ID list, Label3, counter.
         Me.Invoke(d, args)
 
-        Return
-
     End Sub
     Public Sub UIUpdate(ByVal strClock As String, _
             ByVal strIDList As String, _
@@ -263,11 +261,10 @@ Public Class frmUploader
 
                     If radMethodURL.Checked Then
                         Dim strHTML As String = ""
-                        Dim strWebAddress As String = strUploadURL
                         ' A row already in the pending list is not requested again; strHTML then
                         ' stays empty and matches neither reply check.
                         If Not strUploadIDList.Contains(dr("id").ToString()) Then
-                            strHTML = GetPageAsString(New Uri(strWebAddress))
+                            strHTML = GetPageAsString(New Uri(strUploadURL))
                         End If
 
                         ' A duplicate reply means the server already holds this row, so it is
@@ -414,8 +411,6 @@ Public Class frmUploader
         ' Both stamps are cut to whole seconds.
         Dim d As Date = New Date(Now.Year, Now.Month, Now.Day, Now.Hour, Now.Minute, Now.Second)
 
-        Dim e As Date = New Date(Now.Year, Now.Month, Now.Day, Now.Hour, Now.Minute, Now.Second)
-
         Try
             Dim q As String = " UPDATE logSystem SET logDate = GETDATE() WHERE logName = 'WEBUPLOADER' "
             qFunctions.CreateCommand(q, ConnectionStringMSQL)
@@ -423,7 +418,7 @@ Public Class frmUploader
             IO.File.SetCreationTime(_strPath, d)
 
 
-            IO.File.SetLastWriteTime(_strPath, e)
+            IO.File.SetLastWriteTime(_strPath, d)
         Catch ex As Exception
             ' A missing log file is created empty; its stamps are set on the next tick.
             If ex.Message.Contains("Could not find file ") Then
@@ -465,8 +460,7 @@ Public Class frmUploader
     Private Sub txtNewerThan_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNewerThan.Click
         Dim a As New frmDialogDate(txtNewerThan.Text)
         If a.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim d As String = a.UserSelected
-            txtNewerThan.Text = d
+            txtNewerThan.Text = a.UserSelected
         End If
     End Sub
 
